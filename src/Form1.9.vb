@@ -76,7 +76,7 @@ Partial Public Class Form1
 
         For i As Integer = 0 To strScrEx.Length - 1
             If dgv(5, ch - 1).Value = strScrEx(i) Then
-                tmp = Hex(i) + 1
+                tmp = Hex(i + 1)
                 Do Until Len(tmp) >= 4
                     tmp = "0" & tmp
                 Loop
