@@ -8,7 +8,8 @@ dotnet build tests/DPM60win.Tests.vbproj -nologo -v q || { echo "0 passed, 1 fai
 export LANG=ja_JP.UTF-8
 . scripts/link.sh
 rm -f "$LINK_DIR/results.xml"
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 xvfb-run -a -s "-screen 0 1600x1000x24" mono "$runner" tests/bin/Debug/net48/DPM60win.Tests.dll \
     -noappdomain -parallel none -xml "$LINK_DIR/results.xml" "$@"
 total=$(grep -o 'total="[0-9]*"' "$LINK_DIR/results.xml" 2>/dev/null | head -1 | grep -o '[0-9]*')

@@ -713,7 +713,8 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub HelpToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub HelpToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles HelpToolStripMenuItem1.Click
         My.Forms.Model.ShowDialog()
+        Call SetTitleBar()
     End Sub
 End Class
