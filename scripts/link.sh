@@ -23,7 +23,7 @@ export MONO_CONFIG="$LINK_DIR/mono.config"
 if [ ! -e "$PROGRAM_PORT" ] || [ ! -e "$RADIO_PORT" ] || ! pgrep -f "link=$PROGRAM_PORT" >/dev/null; then
     pkill -f "link=$PROGRAM_PORT" 2>/dev/null
     rm -f "$PROGRAM_PORT" "$RADIO_PORT"
-    socat "pty,raw,echo=0,link=$PROGRAM_PORT" "pty,raw,echo=0,link=$RADIO_PORT" &
+    socat "pty,raw,echo=0,link=$PROGRAM_PORT" "pty,raw,echo=0,link=$RADIO_PORT" </dev/null >/dev/null 2>&1 &
     for _ in $(seq 50); do [ -e "$PROGRAM_PORT" ] && [ -e "$RADIO_PORT" ] && break; sleep 0.1; done
 fi
 export PROGRAM_PORT RADIO_PORT
