@@ -34,6 +34,27 @@ Partial Public Class Form1
         txtSER.Text = ""
     End Sub
 
+    '起動PIN (AL~PINM の応答) を表示
+    Private Sub ExpandPINM()
+        If Regex.IsMatch(strRx, "^[0-9]{5}$") = True Then
+            chkMasterPIN.Checked = True
+            cmbMasterPIN.SelectedIndex = Val(Mid(strRx, 1, 4))
+            cmbMasterPINlimit.SelectedIndex = Val(Mid(strRx, 5, 1))
+        Else
+            chkMasterPIN.Checked = False
+        End If
+    End Sub
+
+    'セットモードPIN (AL~PINS の応答) を表示
+    Private Sub ExpandPINS()
+        If Regex.IsMatch(strRx, "^[0-9]{5}$") = True Then
+            chkSetmodePIN.Checked = True
+            cmbSetmodePIN.SelectedIndex = Val(Mid(strRx, 1, 4))
+        Else
+            chkSetmodePIN.Checked = False
+        End If
+    End Sub
+
     'PINの読み出し (ロック中の無線機からも読める)
     Private Sub btReadPIN_Click(sender As Object, e As EventArgs) Handles btReadPIN.Click
         SetControl(False)
@@ -45,22 +66,11 @@ Partial Public Class Form1
 
         strRx = sio.SioSendData("AL~PINM", 1000)
         If String.IsNullOrEmpty(strRx) = True Then GoTo ERR_HANDLE
-        If Regex.IsMatch(strRx, "^[0-9]{5}$") = True Then
-            chkMasterPIN.Checked = True
-            cmbMasterPIN.SelectedIndex = Val(Mid(strRx, 1, 4))
-            cmbMasterPINlimit.SelectedIndex = Val(Mid(strRx, 5, 1))
-        Else
-            chkMasterPIN.Checked = False
-        End If
+        ExpandPINM()
 
         strRx = sio.SioSendData("AL~PINS", 1000)
         If String.IsNullOrEmpty(strRx) = True Then GoTo ERR_HANDLE
-        If Regex.IsMatch(strRx, "^[0-9]{5}$") = True Then
-            chkSetmodePIN.Checked = True
-            cmbSetmodePIN.SelectedIndex = Val(Mid(strRx, 1, 4))
-        Else
-            chkSetmodePIN.Checked = False
-        End If
+        ExpandPINS()
         GoTo QUIT
 
 ERR_HANDLE:

@@ -316,13 +316,7 @@ Partial Public Class Form1
             ' A five-digit reply means the PIN is on. The first four digits give the PIN index and
             ' the fifth the limit index. Any other non-empty reply means the PIN is off, not an
             ' error.
-            If Regex.IsMatch(strRx, "^[0-9]{5}$") = True Then
-                chkMasterPIN.Checked = True
-                cmbMasterPIN.SelectedIndex = Val(Mid(strRx, 1, 4))
-                cmbMasterPINlimit.SelectedIndex = Val(Mid(strRx, 5, 1))
-            Else
-                chkMasterPIN.Checked = False
-            End If
+            ExpandPINM()
 
             strRx = sio.SioSendData("AL~PINS", 1000)
             If String.IsNullOrEmpty(strRx) = True Then
@@ -331,12 +325,7 @@ Partial Public Class Form1
             Else
                 pbar.Value += 2
                 pbar.Value -= 1
-                If Regex.IsMatch(strRx, "^[0-9]{5}$") = True Then
-                    chkSetmodePIN.Checked = True
-                    cmbSetmodePIN.SelectedIndex = Val(Mid(strRx, 1, 4))
-                Else
-                    chkSetmodePIN.Checked = False
-                End If
+                ExpandPINS()
 
                 If chkScrSp.Visible = True Then
                     strRx = sio.SioSendData("AL~SCREX", 1000)
