@@ -5,7 +5,7 @@
 ' RX113 code flash written through the CPU's boot mode. It prints each command it gets.
 '
 ' Usage: mono RadioStandIn.exe --port PATH [--model DJ-DPS70] [--locked] [--ver TEXT]
-'        [--dspver TEXT] [--bt "ADDRESS NAME"]...
+'        [--dspver TEXT] [--csm TEXT] [--ser TEXT] [--bt "ADDRESS NAME"]...
 Imports System.IO
 Imports System.IO.Ports
 Imports System.Text
@@ -24,6 +24,8 @@ Public Module Program
                 Case "--locked" : radio.Locked = True
                 Case "--ver" : i += 1 : radio.Ver = args(i)
                 Case "--dspver" : i += 1 : radio.DspVer = args(i)
+                Case "--csm" : i += 1 : radio.Csm = args(i)
+                Case "--ser" : i += 1 : radio.Ser = args(i)
                 Case "--bt" : i += 1 : radio.Paired.Add(args(i))
                 Case Else
                     Console.Error.WriteLine("unknown option: " & args(i))
@@ -46,8 +48,8 @@ Public Class Radio
     Public Memory(&HFFFF) As Byte
     Public Model As String = "DJ-DPS70"
     Public Locked As Boolean
-    Public Csm As String = ""
-    Public Ser As String = ""
+    Public Csm As String = "CSM-0001"
+    Public Ser As String = "00000001"
     Public Ver As String = "1.00"
     Public DspVer As String = "1.00"
     Public PinM As String = ""
