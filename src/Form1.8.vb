@@ -26,8 +26,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ExpandAppearRptCh()
-
-        cmbAppearRptCh.SelectedIndex = 0
+        If strAppearRptCh = "01" Then
+            cmbAppearRptCh.SelectedIndex = 1
+        Else
+            cmbAppearRptCh.SelectedIndex = 0
+        End If
     End Sub
 
 
@@ -194,7 +197,7 @@ Partial Public Class Form1
             Loop
             Mid(strSysAll, 149, 2) = val
         ElseIf cmbSettings(13).SelectedIndex <= 210 Then
-            Mid(strSysAll, 153, 2) = "02"
+            Mid(strSysAll, 153, 2) = "03"
             val = Hex(cmbSettings(13).SelectedIndex - 200)
             Do While Len(val) < 2
                 val = "0" & val

@@ -26,6 +26,7 @@ Public Class RadioTests
         ui.Setting(49).SelectedIndex = 4
         ui.Setting(5).SelectedIndex = 1
         ui.Setting(1).SelectedIndex = 300
+        ui.Setting(13).SelectedIndex = 205
         f.chkMasterPIN.Checked = True
         f.cmbMasterPIN.SelectedIndex = 1234
         f.cmbMasterPINlimit.SelectedIndex = 3
@@ -47,6 +48,7 @@ Public Class RadioTests
         Assert.Equal(4, ui.Setting(49).SelectedIndex)
         Assert.Equal(1, ui.Setting(5).SelectedIndex)
         Assert.Equal(300, ui.Setting(1).SelectedIndex)
+        Assert.Equal(205, ui.Setting(13).SelectedIndex)
         Assert.True(f.chkMasterPIN.Checked)
         Assert.Equal(1234, f.cmbMasterPIN.SelectedIndex)
         Assert.Equal(3, f.cmbMasterPINlimit.SelectedIndex)
@@ -168,6 +170,29 @@ Public Class RadioTests
             Assert.Equal("オン", ui.Form.dgv(6, 82).Value)
             Assert.Equal("42", ui.Form.dgv(5, 50).Value)
             Assert.Equal(42, ui.Setting(74).SelectedIndex)
+        End Using
+        File.Delete(path)
+    End Sub
+
+    <Fact>
+    Public Sub SaveThenOpenKeepsTheRelayChannelDisplayOfA467EModel()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "dpm60test.B70E")
+        File.Delete(path)
+        Using ui As New Ui
+            ui.Form.rdoModelBU70DE.Visible = True
+            ui.Form.rdoModelBU70DE.Checked = True
+            ui.Form.cmbAppearRptCh.SelectedIndex = 1
+            ui.Answers.Enqueue(path)
+            ui.Form.SaveToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Contains("APPEAR_RPT_CH:01", File.ReadAllLines(path))
+        Using ui As New Ui
+            ui.Form.rdoModelBU70DE.Visible = True
+            ui.Form.rdoModelBU70DE.Checked = True
+            ui.Answers.Enqueue(path)
+            ui.Form.OpenToolStripMenuItem.PerformClick()
+            Assert.Empty(ui.Messages)
+            Assert.Equal(1, ui.Form.cmbAppearRptCh.SelectedIndex)
         End Using
         File.Delete(path)
     End Sub
