@@ -41,7 +41,7 @@ Partial Public Class Form1
                     MsgBox("無線機のロックを解除してください")
                     GoTo Quit
                 ElseIf strRx = "OK" Then
-                Else : GoTo Quit
+                Else : GoTo NG
                 End If
             Else
                 If strRx = "Locked" Then
