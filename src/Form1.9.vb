@@ -530,164 +530,170 @@ Partial Public Class Form1
 
         strName = strSaveFileName
 
+        Try
 
-        ' WriteAllText creates or truncates the file with the START line, and every later line is
-        ' appended. This model chain mirrors the one above, so a chosen name always gets a START
-        ' line.
-        If rdoModelS70.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:S70" & vbCrLf, sjisEnc)
-        ElseIf rdoModelS71.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:S71" & vbCrLf, sjisEnc)
-        ElseIf rdoModelS72.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:S72" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU70D.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU70D" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU71D.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU71D" & vbCrLf, sjisEnc)
-        ElseIf rdoModelM60.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:M60" & vbCrLf, sjisEnc)
-        ElseIf rdoModelM61.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:M61" & vbCrLf, sjisEnc)
-        ElseIf rdoModelM62.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:M62" & vbCrLf, sjisEnc)
-        ElseIf rdoModelM80.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:M80" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU60D.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU60D" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU61D.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU61D" & vbCrLf, sjisEnc)
-        ElseIf rdoModelS70E.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:S70E" & vbCrLf, sjisEnc)
-        ElseIf rdoModelS71E.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:S71E" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU70DE.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU70DE" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU71DE.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU71DE" & vbCrLf, sjisEnc)
-        ElseIf rdoModelM60E.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:M60E" & vbCrLf, sjisEnc)
-        ElseIf rdoModelM61E.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:M61E" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU60DE.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU60DE" & vbCrLf, sjisEnc)
-        ElseIf rdoModelBU61DE.Checked = True Then
-            System.IO.File.WriteAllText(strName, "START:BU61DE" & vbCrLf, sjisEnc)
-        End If
-
-        System.IO.File.AppendAllText(strName, "SETTINGS:" & MakeSettings() & vbCrLf, sjisEnc)
-        ' SETTINGS22 is written as last loaded, not rebuilt from the form.
-        System.IO.File.AppendAllText(strName, "SETTINGS22:" & strSys22 & vbCrLf, sjisEnc)
-        System.IO.File.AppendAllText(strName, "DIS_RESET:" & MakeSettingsDisReset() & vbCrLf, sjisEnc)
-        System.IO.File.AppendAllText(strName, "DIS_ENTSET:" & MakeSettingsDisEntSet() & vbCrLf, sjisEnc)
-        System.IO.File.AppendAllText(strName, "APPEAR_RPT_CH:" & MakeAppearRptCh() & vbCrLf, sjisEnc)
-        System.IO.File.AppendAllText(strName, "HIDE_SETMODE:" & MakeHideSetmode() & vbCrLf, sjisEnc)
-
-        For addr = 0 To 3
-            ' The opening messages are re-encoded from the text boxes first, so strOpen matches
-            ' what is saved.
-            strOpen(addr) = MakeCharacters2hex(txtOpen(addr).Text)
-            System.IO.File.AppendAllText(strName, "OPENING" & addr & ":" & strOpen(addr) & vbCrLf, sjisEnc)
-        Next
-
-        For addr = 0 To 3
-            System.IO.File.AppendAllText(strName, "SMS" & addr & ":" & MakeSMS(addr) & vbCrLf, sjisEnc)
-        Next
-
-
-        ' If none of the four categories is selected, chMax stays 0 and no CH lines are written.
-        Dim chMax As Integer
-        If selectedCat = CAT_467N Then
-            chMax = CH_467N_MAX
-        ElseIf selectedCat = CAT_467E Then
-            chMax = CH_467E_MAX
-        ElseIf selectedCat = CAT_351N Then
-            chMax = 35
-        ElseIf selectedCat = CAT_351E Then
-            chMax = 97
-        End If
-
-        For ch As Integer = 1 To chMax
-            ' Channel numbers are written as two digits to match the CH key the loader accepts.
-            System.IO.File.AppendAllText(strName, "CH" & Format(ch, "00") & ":" & MakeCh(ch) & vbCrLf, sjisEnc)
-        Next
-
-        ' IDs 1 to 210 are written with three-digit numbers. The loader matches ID plus three
-        ' digits and fills grid row number minus one.
-        For addr = 1 To 210
-            strID(addr) = MakeCharacters2hex(dgv2(0, addr - 1).Value)
-            System.IO.File.AppendAllText(strName, "ID" & Format(addr, "000") & ":" & strID(addr) & vbCrLf, sjisEnc)
-        Next
-
-
-        If chkMasterPIN.Checked = True Then
-            tmp = "1"
-        Else
-            tmp = "0"
-        End If
-        ' This must keep the layout the PINM loader reads: flag, four-digit index, then the limit
-        ' index.
-        System.IO.File.AppendAllText(strName, "PINM:" & tmp & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, sjisEnc)
-
-
-        If chkSetmodePIN.Checked = True Then
-            tmp = "1"
-        Else
-            tmp = "0"
-        End If
-        System.IO.File.AppendAllText(strName, "PINS:" & tmp & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, sjisEnc)
-
-
-        ' Nothing is written for a model that hides or disables the option, and loading such a
-        ' file leaves the checkbox as it was.
-        If chkScrSp.Visible = True AndAlso chkScrSp.Enabled = True Then
-            If chkScrSp.Checked = True AndAlso grpScrSp.Visible = True Then
-                ' Each part is written in the form the loader expects, and the name is cut to 16
-                ' hex characters (8 bytes).
-                tmp = Format(cmbScrSpType.SelectedIndex + 16, "00") & _
-                Format(cmbScrSpGrp.SelectedIndex + 1, "000") & _
-                Format(cmbScrSpCode.SelectedIndex + 1, "00") & _
-                Format(cmbScrSpVisible.SelectedIndex, "00") & _
-                Mid(MakeCharacters2hex(txtScrSpName.Text), 1, 16)
-            Else
-                ' This short value fails the loader's pattern, which leaves the option unchecked
-                ' on reload.
-                tmp = "0000000"
+            ' WriteAllText creates or truncates the file with the START line, and every later line is
+            ' appended. This model chain mirrors the one above, so a chosen name always gets a START
+            ' line.
+            If rdoModelS70.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:S70" & vbCrLf, sjisEnc)
+            ElseIf rdoModelS71.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:S71" & vbCrLf, sjisEnc)
+            ElseIf rdoModelS72.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:S72" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU70D.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU70D" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU71D.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU71D" & vbCrLf, sjisEnc)
+            ElseIf rdoModelM60.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:M60" & vbCrLf, sjisEnc)
+            ElseIf rdoModelM61.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:M61" & vbCrLf, sjisEnc)
+            ElseIf rdoModelM62.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:M62" & vbCrLf, sjisEnc)
+            ElseIf rdoModelM80.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:M80" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU60D.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU60D" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU61D.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU61D" & vbCrLf, sjisEnc)
+            ElseIf rdoModelS70E.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:S70E" & vbCrLf, sjisEnc)
+            ElseIf rdoModelS71E.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:S71E" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU70DE.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU70DE" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU71DE.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU71DE" & vbCrLf, sjisEnc)
+            ElseIf rdoModelM60E.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:M60E" & vbCrLf, sjisEnc)
+            ElseIf rdoModelM61E.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:M61E" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU60DE.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU60DE" & vbCrLf, sjisEnc)
+            ElseIf rdoModelBU61DE.Checked = True Then
+                System.IO.File.WriteAllText(strName, "START:BU61DE" & vbCrLf, sjisEnc)
             End If
-            System.IO.File.AppendAllText(strName, "SCRSP:" & tmp & vbCrLf, sjisEnc)
-        End If
 
-        ' These fields are saved only when shown, but the loader fills them whenever the line is
-        ' present.
-        If txtCSM.Visible = True Then
-            System.IO.File.AppendAllText(strName, "CSM:" & txtCSM.Text & vbCrLf, sjisEnc)
-        End If
+            System.IO.File.AppendAllText(strName, "SETTINGS:" & MakeSettings() & vbCrLf, sjisEnc)
+            ' SETTINGS22 is written as last loaded, not rebuilt from the form.
+            System.IO.File.AppendAllText(strName, "SETTINGS22:" & strSys22 & vbCrLf, sjisEnc)
+            System.IO.File.AppendAllText(strName, "DIS_RESET:" & MakeSettingsDisReset() & vbCrLf, sjisEnc)
+            System.IO.File.AppendAllText(strName, "DIS_ENTSET:" & MakeSettingsDisEntSet() & vbCrLf, sjisEnc)
+            System.IO.File.AppendAllText(strName, "APPEAR_RPT_CH:" & MakeAppearRptCh() & vbCrLf, sjisEnc)
+            System.IO.File.AppendAllText(strName, "HIDE_SETMODE:" & MakeHideSetmode() & vbCrLf, sjisEnc)
 
-        If txtSER.Visible = True Then
-            System.IO.File.AppendAllText(strName, "SER:" & txtSER.Text & vbCrLf, sjisEnc)
-        End If
+            For addr = 0 To 3
+                ' The opening messages are re-encoded from the text boxes first, so strOpen matches
+                ' what is saved.
+                strOpen(addr) = MakeCharacters2hex(txtOpen(addr).Text)
+                System.IO.File.AppendAllText(strName, "OPENING" & addr & ":" & strOpen(addr) & vbCrLf, sjisEnc)
+            Next
 
-        If txtVer.Visible = True Then
-            System.IO.File.AppendAllText(strName, "VER:" & txtVer.Text & vbCrLf, sjisEnc)
-        End If
-
-        If txtReceiptNo.Visible = True Then
-            System.IO.File.AppendAllText(strName, "RECEIPT_NO:" & txtReceiptNo.Text & vbCrLf, sjisEnc)
-        End If
-
-        If txtDSP.Visible = True Then
-            System.IO.File.AppendAllText(strName, "DSP_VER:" & txtDSP.Text & vbCrLf, sjisEnc)
-        End If
-
-        If txtDistributor2.Visible = True Then
-            System.IO.File.AppendAllText(strName, "DISTRIBUTOR2:" & txtDistributor2.Text & vbCrLf, sjisEnc)
-        End If
-
-        ' END is skipped on load, like START.
-        System.IO.File.AppendAllText(strName, "END:" & vbCrLf, sjisEnc)
+            For addr = 0 To 3
+                System.IO.File.AppendAllText(strName, "SMS" & addr & ":" & MakeSMS(addr) & vbCrLf, sjisEnc)
+            Next
 
 
-        TITLE_FILE_NAME = " [" & strName & "]"
-        Call SetTitleBar()
+            ' If none of the four categories is selected, chMax stays 0 and no CH lines are written.
+            Dim chMax As Integer
+            If selectedCat = CAT_467N Then
+                chMax = CH_467N_MAX
+            ElseIf selectedCat = CAT_467E Then
+                chMax = CH_467E_MAX
+            ElseIf selectedCat = CAT_351N Then
+                chMax = 35
+            ElseIf selectedCat = CAT_351E Then
+                chMax = 97
+            End If
+
+            For ch As Integer = 1 To chMax
+                ' Channel numbers are written as two digits to match the CH key the loader accepts.
+                System.IO.File.AppendAllText(strName, "CH" & Format(ch, "00") & ":" & MakeCh(ch) & vbCrLf, sjisEnc)
+            Next
+
+            ' IDs 1 to 210 are written with three-digit numbers. The loader matches ID plus three
+            ' digits and fills grid row number minus one.
+            For addr = 1 To 210
+                strID(addr) = MakeCharacters2hex(dgv2(0, addr - 1).Value)
+                System.IO.File.AppendAllText(strName, "ID" & Format(addr, "000") & ":" & strID(addr) & vbCrLf, sjisEnc)
+            Next
+
+
+            If chkMasterPIN.Checked = True Then
+                tmp = "1"
+            Else
+                tmp = "0"
+            End If
+            ' This must keep the layout the PINM loader reads: flag, four-digit index, then the limit
+            ' index.
+            System.IO.File.AppendAllText(strName, "PINM:" & tmp & Format(cmbMasterPIN.SelectedIndex, "0000") & cmbMasterPINlimit.SelectedIndex & vbCrLf, sjisEnc)
+
+
+            If chkSetmodePIN.Checked = True Then
+                tmp = "1"
+            Else
+                tmp = "0"
+            End If
+            System.IO.File.AppendAllText(strName, "PINS:" & tmp & Format(cmbSetmodePIN.SelectedIndex, "0000") & vbCrLf, sjisEnc)
+
+
+            ' Nothing is written for a model that hides or disables the option, and loading such a
+            ' file leaves the checkbox as it was.
+            If chkScrSp.Visible = True AndAlso chkScrSp.Enabled = True Then
+                If chkScrSp.Checked = True AndAlso grpScrSp.Visible = True Then
+                    ' Each part is written in the form the loader expects, and the name is cut to 16
+                    ' hex characters (8 bytes).
+                    tmp = Format(cmbScrSpType.SelectedIndex + 16, "00") & _
+                    Format(cmbScrSpGrp.SelectedIndex + 1, "000") & _
+                    Format(cmbScrSpCode.SelectedIndex + 1, "00") & _
+                    Format(cmbScrSpVisible.SelectedIndex, "00") & _
+                    Mid(MakeCharacters2hex(txtScrSpName.Text), 1, 16)
+                Else
+                    ' This short value fails the loader's pattern, which leaves the option unchecked
+                    ' on reload.
+                    tmp = "0000000"
+                End If
+                System.IO.File.AppendAllText(strName, "SCRSP:" & tmp & vbCrLf, sjisEnc)
+            End If
+
+            ' These fields are saved only when shown, but the loader fills them whenever the line is
+            ' present.
+            If txtCSM.Visible = True Then
+                System.IO.File.AppendAllText(strName, "CSM:" & txtCSM.Text & vbCrLf, sjisEnc)
+            End If
+
+            If txtSER.Visible = True Then
+                System.IO.File.AppendAllText(strName, "SER:" & txtSER.Text & vbCrLf, sjisEnc)
+            End If
+
+            If txtVer.Visible = True Then
+                System.IO.File.AppendAllText(strName, "VER:" & txtVer.Text & vbCrLf, sjisEnc)
+            End If
+
+            If txtReceiptNo.Visible = True Then
+                System.IO.File.AppendAllText(strName, "RECEIPT_NO:" & txtReceiptNo.Text & vbCrLf, sjisEnc)
+            End If
+
+            If txtDSP.Visible = True Then
+                System.IO.File.AppendAllText(strName, "DSP_VER:" & txtDSP.Text & vbCrLf, sjisEnc)
+            End If
+
+            If txtDistributor2.Visible = True Then
+                System.IO.File.AppendAllText(strName, "DISTRIBUTOR2:" & txtDistributor2.Text & vbCrLf, sjisEnc)
+            End If
+
+            ' END is skipped on load, like START.
+            System.IO.File.AppendAllText(strName, "END:" & vbCrLf, sjisEnc)
+
+
+            TITLE_FILE_NAME = " [" & strName & "]"
+            Call SetTitleBar()
+
+        Catch ex As Exception
+            ' The title bar keeps the previous file name, and lines already written stay in the file.
+            MessageBox.Show(Err.Description, "ERROR")
+        End Try
 
 
     End Sub
