@@ -353,7 +353,7 @@ Partial Public Class Form1
         cmbSetmodePIN.SelectedIndex = 0
         cmbScrSpType.Items.Clear()
 
-        For i As Integer = 16 To CH_351N_SKY_MIN
+        For i As Integer = 16 To 31
             cmbScrSpType.Items.Add(Format(i, "00"))
         Next
 

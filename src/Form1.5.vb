@@ -5,10 +5,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Const SETMODE_CONTROL_LAYOUT_PARAM As Integer = 38 'チャンネル設定の前までの設定項目数(最終設定項目-1★)
-    ''' <summary>
-    ''' These constants also serve as cmbSettings indexes in InitSetmodeCombobox. Changing a value
-    ''' here also changes which combo box gets filled there.
-    ''' </summary>
     Private Const CH_351E_SKY_MIN As Integer = 83
     Private Const CH_467E_MAX As Integer = 75
     Private Const CH_467E_RPT_MIN As Integer = 76
@@ -72,11 +68,9 @@ Partial Public Class Form1
             cmbSettings(24).Items.Add(item)
             cmbSettings(29).Items.Add(item)
             cmbSettings(30).Items.Add(item) '353:送信出力選択(プライオリティ)
-            ' The value 31 of this constant is used as a combo index. The same holds for 38, 83,
-            ' 65, 85, 75 and 76 further down.
-            cmbSettings(CH_351N_SKY_MIN).Items.Add(item) 'デュアル受信
+            cmbSettings(31).Items.Add(item) 'デュアル受信
             cmbSettings(35).Items.Add(item) '親局
-            cmbSettings(SETMODE_CONTROL_LAYOUT_PARAM).Items.Add(item) 'ボタン用トーン
+            cmbSettings(38).Items.Add(item) 'ボタン用トーン
             cmbSettings(42).Items.Add(item) '通話時復唱
             cmbSettings(44).Items.Add(item) '操作案内
             cmbSettings(52).Items.Add(item) 'LCD消灯
@@ -84,7 +78,7 @@ Partial Public Class Form1
             cmbSettings(58).Items.Add(item) 'FANA起動音量あり
             cmbSettings(60).Items.Add(item) '連続スイープ
 
-            cmbSettings(CH_351E_SKY_MIN).Items.Add(item) '一般送信モード
+            cmbSettings(83).Items.Add(item) '一般送信モード
             cmbSettings(104).Items.Add(item) '職員証認証
             cmbSettings(109).Items.Add(item) 'FANA音声停止
             cmbSettings(110).Items.Add(item) 'ネット優先
@@ -102,7 +96,7 @@ Partial Public Class Form1
             cmbSettings(63).Items.Add(item)
         Next
         For Each item As String In {"無線送信", "ｱﾌﾟﾘ送信", "同時送信"}
-            cmbSettings(CH_467N_MAX).Items.Add(item)
+            cmbSettings(65).Items.Add(item)
         Next
         For Each item As String In {"オフ", "オン", "切替"}
             cmbSettings(66).Items.Add(item)
@@ -252,25 +246,25 @@ Partial Public Class Form1
             ' If selectedCat matches none of the four categories, combos 68, 84 and 85 stay empty.
             cmbSettings(68).Items.AddRange(strChNumber467N)
             cmbSettings(84).Items.AddRange(strChNumber467N)
-            cmbSettings(CH_467E_RPT_MAX).Items.AddRange(strChNumber467N)
+            cmbSettings(85).Items.AddRange(strChNumber467N)
 
         ElseIf selectedCat = CAT_467E Then
 
             cmbSettings(68).Items.AddRange(strChNumber467E)
             cmbSettings(84).Items.AddRange(strChNumber467E)
-            cmbSettings(CH_467E_RPT_MAX).Items.AddRange(strChNumber467E)
+            cmbSettings(85).Items.AddRange(strChNumber467E)
 
         ElseIf selectedCat = CAT_351N Then
 
             cmbSettings(68).Items.AddRange(strChNumber351N)
             cmbSettings(84).Items.AddRange(strChNumber351N)
-            cmbSettings(CH_467E_RPT_MAX).Items.AddRange(strChNumber351N)
+            cmbSettings(85).Items.AddRange(strChNumber351N)
 
         ElseIf selectedCat = CAT_351E Then
 
             cmbSettings(68).Items.AddRange(strChNumber351E)
             cmbSettings(84).Items.AddRange(strChNumber351E)
-            cmbSettings(CH_467E_RPT_MAX).Items.AddRange(strChNumber351E)
+            cmbSettings(85).Items.AddRange(strChNumber351E)
 
         End If
 
@@ -297,14 +291,14 @@ Partial Public Class Form1
         If selectedCab = CAB_MOBILE Then
             For i As Integer = 0 To 42
                 cmbSettings(74).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
-                cmbSettings(CH_467E_MAX).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
-                cmbSettings(CH_467E_RPT_MIN).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
+                cmbSettings(75).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
+                cmbSettings(76).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
             Next
         Else
             For i As Integer = 0 To 32
                 cmbSettings(74).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
-                cmbSettings(CH_467E_MAX).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
-                cmbSettings(CH_467E_RPT_MIN).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
+                cmbSettings(75).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
+                cmbSettings(76).Items.Add(i) 'ｿﾌﾄｽｲｯﾁ/ｱﾌﾟﾘ操作
             Next
         End If
 

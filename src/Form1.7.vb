@@ -453,7 +453,7 @@ Quit:
         ExpandSettingsSub(10, 152)
         ExpandSettingsSub(11, 153)
         ExpandSettingsSub(12, 154)
-        ExpandSettingsSub(15, SETMODE_CONTROL_LAYOUT_PARAM)
+        ExpandSettingsSub(15, 38)
         ExpandSettingsSub(16, 177)
         ExpandSettingsSub(17, 178)
         ExpandSettingsSub(18, 78)
@@ -470,15 +470,15 @@ Quit:
         ExpandSettingsSub(28, 22)
         ExpandSettingsSub(29, 159)
         ExpandSettingsSub(30, 161)
-        ExpandSettingsSub(CH_351N_SKY_MIN, 140)
+        ExpandSettingsSub(31, 140)
         ExpandSettingsSub(32, 50)
         ExpandSettingsSub(33, 70)
         ExpandSettingsSub(34, 71)
-        ExpandSettingsSub(CH_467N_MAX, 73)
+        ExpandSettingsSub(65, 73)
         ExpandSettingsSub(35, 81)
         ExpandSettingsSub(36, 142)
         ExpandSettingsSub(37, 156)
-        ExpandSettingsSub(SETMODE_CONTROL_LAYOUT_PARAM, 8)
+        ExpandSettingsSub(38, 8)
         ExpandSettingsSub(39, 59)
         ExpandSettingsSub(40, 51)
         ExpandSettingsSub(41, 41)
@@ -504,11 +504,11 @@ Quit:
         ExpandSettingsSub(72, 91)
         ExpandSettingsSub(73, 66)
         ExpandSettingsSub(74, 67)
-        ExpandSettingsSub(CH_467E_MAX, 69)
-        ExpandSettingsSub(CH_467E_RPT_MIN, 68)
-        ExpandSettingsSub(CH_351E_SKY_MIN, 34)
+        ExpandSettingsSub(75, 69)
+        ExpandSettingsSub(76, 68)
+        ExpandSettingsSub(83, 34)
         ExpandSettingsSub(84, 35)
-        ExpandSettingsSub(CH_467E_RPT_MAX, 36)
+        ExpandSettingsSub(85, 36)
         ExpandSettingsSub(86, 37)
         ExpandSettingsSub(87, 42)
         ExpandSettingsSub(89, 94)
@@ -576,7 +576,7 @@ Quit:
             rdoModelBU61D.Checked OrElse _
             rdoModelM61E.Checked OrElse _
             rdoModelBU61DE.Checked Then
-            ExpandSettingsSub(82, CH_351N_SKY_MIN)
+            ExpandSettingsSub(82, 31)
         End If
 
         ExpandSettingsSub(45, 216)
@@ -592,7 +592,7 @@ Quit:
 
         ' Bits 1, 2 and 3 drive combos 62, 63 and 64. A byte of &H0A sets 62 and 64 to 1 and 63 to
         ' 0. This position is used without the +1.
-        val = CInt("&H" & Mid(strSysAll, CH_351N_SKY_MIN, 2))
+        val = CInt("&H" & Mid(strSysAll, 31, 2))
         If val And &H2 Then
             cmbSettings(62).SelectedIndex = 1
         Else

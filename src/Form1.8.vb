@@ -219,7 +219,7 @@ Partial Public Class Form1
         Call MakeSettingsSub(10, 152)
         Call MakeSettingsSub(11, 153)
         Call MakeSettingsSub(12, 154)
-        Call MakeSettingsSub(15, SETMODE_CONTROL_LAYOUT_PARAM)
+        Call MakeSettingsSub(15, 38)
         Call MakeSettingsSub(16, 177)
         Call MakeSettingsSub(17, 178)
         Call MakeSettingsSub(18, 78)
@@ -351,7 +351,7 @@ Partial Public Class Form1
             OrElse rdoModelBU71D.Checked OrElse rdoModelS71E.Checked _
             OrElse rdoModelBU71DE.Checked OrElse rdoModelM61.Checked _
             OrElse rdoModelM62.Checked OrElse rdoModelBU61D.Checked OrElse rdoModelM61E.Checked OrElse rdoModelBU61DE.Checked Then
-            Call MakeSettingsSub(82, CH_351N_SKY_MIN)
+            Call MakeSettingsSub(82, 31)
 
         End If
         Call MakeSettingsSub(45, 216)
@@ -381,7 +381,7 @@ Partial Public Class Form1
         Do While Len(val) < 2
             val = "0" & val
         Loop
-        Mid(strSysAll, CH_351N_SKY_MIN, 2) = val
+        Mid(strSysAll, 31, 2) = val
 
         ' This runs after every write above so that the 128-character (64-byte) blocks hold the
         ' final values: bytes 0-63, 64-127, 128-191 and 192-255.

@@ -139,10 +139,10 @@ Partial Public Class Form1
         End If
 
 
-        ' The channel name takes 32 hex characters (16 bytes) starting at CH_351N_SKY_MIN in every
+        ' The channel name takes 32 hex characters (16 bytes) starting at position 31 in every
         ' category. The Mid statement replaces no more characters than the converted name holds,
         ' so a shorter result leaves the rest of the old field in place.
-        Mid(strCh(ch), CH_351N_SKY_MIN, 32) = MakeCharacters2hex(dgv(0, ch - 1).Value)
+        Mid(strCh(ch), 31, 32) = MakeCharacters2hex(dgv(0, ch - 1).Value)
 
 
         Return strCh(ch)

@@ -163,7 +163,7 @@ Partial Class Form1
         Me.cmbCom.FormattingEnabled = True
         Me.cmbCom.Location = New System.Drawing.Point(1107, 153)
         Me.cmbCom.Name = "cmbCom"
-        Me.cmbCom.Size = New System.Drawing.Size(CH_467E_MAX, 20)
+        Me.cmbCom.Size = New System.Drawing.Size(75, 20)
         Me.cmbCom.Sorted = True
         Me.cmbCom.TabIndex = 3
         '
@@ -171,7 +171,7 @@ Partial Class Form1
         '
         Me.btRead.Location = New System.Drawing.Point(1107, 179)
         Me.btRead.Name = "btRead"
-        Me.btRead.Size = New System.Drawing.Size(CH_467E_MAX, 52)
+        Me.btRead.Size = New System.Drawing.Size(75, 52)
         Me.btRead.TabIndex = 4
         Me.btRead.Text = "無線機から設定を読み出す"
         Me.btRead.UseVisualStyleBackColor = True
@@ -180,7 +180,7 @@ Partial Class Form1
         '
         Me.btWrite.Location = New System.Drawing.Point(1104, 582)
         Me.btWrite.Name = "btWrite"
-        Me.btWrite.Size = New System.Drawing.Size(CH_467E_MAX, 23)
+        Me.btWrite.Size = New System.Drawing.Size(75, 23)
         Me.btWrite.TabIndex = 5
         Me.btWrite.Text = "Write ALL"
         Me.btWrite.UseVisualStyleBackColor = True
@@ -376,7 +376,7 @@ Partial Class Form1
         'Label13
         '
         Me.Label13.AutoSize = True
-        Me.Label13.Location = New System.Drawing.Point(11, CH_467E_MAX)
+        Me.Label13.Location = New System.Drawing.Point(11, 75)
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(32, 12)
         Me.Label13.TabIndex = 94
@@ -396,7 +396,7 @@ Partial Class Form1
         Me.Label11.AutoSize = True
         Me.Label11.Location = New System.Drawing.Point(11, 23)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(CH_351N_SKY_MIN, 12)
+        Me.Label11.Size = New System.Drawing.Size(31, 12)
         Me.Label11.TabIndex = 92
         Me.Label11.Text = "タイプ"
         '
@@ -496,7 +496,7 @@ Partial Class Form1
         Me.chkMasterPIN.Location = New System.Drawing.Point(789, 314)
         Me.chkMasterPIN.Name = "chkMasterPIN"
         Me.chkMasterPIN.Size = New System.Drawing.Size(209, 16)
-        Me.chkMasterPIN.TabIndex = CH_351N_SKY_MIN
+        Me.chkMasterPIN.TabIndex = 31
         Me.chkMasterPIN.Text = "起動PINと何回間違ったらロックされるか"
         Me.chkMasterPIN.UseVisualStyleBackColor = True
         '
@@ -599,7 +599,7 @@ Partial Class Form1
         Me.dgv2.AllowUserToDeleteRows = False
         Me.dgv2.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgv2.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.idname})
-        Me.dgv2.Location = New System.Drawing.Point(837, CH_467N_MAX)
+        Me.dgv2.Location = New System.Drawing.Point(837, 65)
         Me.dgv2.Name = "dgv2"
         Me.dgv2.RowHeadersWidth = 100
         Me.dgv2.RowTemplate.Height = 21
@@ -663,7 +663,7 @@ Partial Class Form1
         Me.dgv.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.dgv.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgv.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.chname, Me.pow, Me.uc, Me.scrCode, Me.scrType, Me.scrEx, Me.skip, Me.chAssign})
-        Me.dgv.Location = New System.Drawing.Point(32, CH_467N_MAX)
+        Me.dgv.Location = New System.Drawing.Point(32, 65)
         Me.dgv.Name = "dgv"
         Me.dgv.RowHeadersWidth = 100
         Me.dgv.RowTemplate.Height = 21
@@ -1239,7 +1239,7 @@ Partial Class Form1
         Me.txtVer.Location = New System.Drawing.Point(910, 1)
         Me.txtVer.Name = "txtVer"
         Me.txtVer.Size = New System.Drawing.Size(146, 26)
-        Me.txtVer.TabIndex = CH_467E_RPT_MAX
+        Me.txtVer.TabIndex = 85
         '
         'lblVer
         '
@@ -1256,7 +1256,7 @@ Partial Class Form1
         Me.btSERclear.Location = New System.Drawing.Point(569, 2)
         Me.btSERclear.Name = "btSERclear"
         Me.btSERclear.Size = New System.Drawing.Size(41, 24)
-        Me.btSERclear.TabIndex = CH_351E_SKY_MIN
+        Me.btSERclear.TabIndex = 83
         Me.btSERclear.Text = "CLR"
         Me.btSERclear.UseVisualStyleBackColor = True
         '
@@ -1309,7 +1309,7 @@ Partial Class Form1
         '
         Me.btnOpenMOT.Location = New System.Drawing.Point(1107, 67)
         Me.btnOpenMOT.Name = "btnOpenMOT"
-        Me.btnOpenMOT.Size = New System.Drawing.Size(CH_467E_MAX, 23)
+        Me.btnOpenMOT.Size = New System.Drawing.Size(75, 23)
         Me.btnOpenMOT.TabIndex = 89
         Me.btnOpenMOT.Text = "mot file"
         Me.btnOpenMOT.UseVisualStyleBackColor = True
@@ -1319,7 +1319,7 @@ Partial Class Form1
         Me.btnFlash.Enabled = False
         Me.btnFlash.Location = New System.Drawing.Point(1107, 96)
         Me.btnFlash.Name = "btnFlash"
-        Me.btnFlash.Size = New System.Drawing.Size(CH_467E_MAX, 23)
+        Me.btnFlash.Size = New System.Drawing.Size(75, 23)
         Me.btnFlash.TabIndex = 90
         Me.btnFlash.Text = "RX113"
         Me.btnFlash.UseVisualStyleBackColor = True
@@ -1365,7 +1365,7 @@ Partial Class Form1
         '
         Me.btnOldFirmContrast.Location = New System.Drawing.Point(1107, 633)
         Me.btnOldFirmContrast.Name = "btnOldFirmContrast"
-        Me.btnOldFirmContrast.Size = New System.Drawing.Size(CH_467E_MAX, 52)
+        Me.btnOldFirmContrast.Size = New System.Drawing.Size(75, 52)
         Me.btnOldFirmContrast.TabIndex = 95
         Me.btnOldFirmContrast.Text = "旧ファームのコントラストを初期化"
         Me.btnOldFirmContrast.UseVisualStyleBackColor = True
