@@ -54,13 +54,13 @@ Partial Public Class Form1
             ' row.
             For intColIndex = 1 To 6
                 If dgv.CurrentCell.ColumnIndex = intColIndex Then
-                    For intRowIndex = 1 To 35
+                    For intRowIndex = 1 To CH_351N_MAX
                         dgv(intColIndex, intRowIndex - 1).Value = strValue
                     Next
                 End If
             Next
             '-------------pow-------------------
-            For intRowIndex = CH_351N_SKY_MIN To 35
+            For intRowIndex = CH_351N_SKY_MIN To CH_351N_SKY_MAX
                 dgv(1, intRowIndex - 1).Value = strPow(0)
             Next
             '-------uc---------------------
@@ -73,13 +73,13 @@ Partial Public Class Form1
         ElseIf selectedCat = CAT_351E Then
             For intColIndex = 1 To 6
                 If dgv.CurrentCell.ColumnIndex = intColIndex Then
-                    For intRowIndex = 1 To 97
+                    For intRowIndex = 1 To CH_351E_MAX
                         dgv(intColIndex, intRowIndex - 1).Value = strValue
                     Next
                 End If
             Next
             '-------------pow-------------------
-            For intRowIndex = CH_351E_SKY_MIN To 97
+            For intRowIndex = CH_351E_SKY_MIN To CH_351E_SKY_MAX
                 dgv(1, intRowIndex - 1).Value = strPow(0)
             Next
             '-------uc---------------------

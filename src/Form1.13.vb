@@ -58,7 +58,7 @@ Partial Public Class Form1
     'PINの読み出し (ロック中の無線機からも読める)
     Private Sub btReadPIN_Click(sender As Object, e As EventArgs) Handles btReadPIN.Click
         SetControl(False)
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
         SendALmodelName()
         If strRx = "OK" OrElse strRx = "Locked" Then
         Else : GoTo ERR_HANDLE
@@ -85,7 +85,7 @@ QUIT:
         Dim strTmp As String
 
         SetControl(False)
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
         SendALmodelName()
         If strRx <> "OK" Then GoTo ERR_HANDLE
 

@@ -36,16 +36,16 @@ Partial Public Class Form1
                 Next
             End If
         ElseIf selectedCat = CAT_351N Then
-            If dgv.RowCount <> 35 Then
+            If dgv.RowCount <> CH_351N_MAX Then
                 dgv.Rows.Clear()
-                For i = 1 To 35
+                For i = 1 To CH_351N_MAX
                     dgv.Rows.Add()
                     dgv.Rows(i - 1).HeaderCell.Value = strChNumber351N(i - 1)
                     Call InitChData(i)
                 Next
                 ' Column 1 is locked and grayed from channel 31 to 35, which is rows 30–34, five
                 ' channels.
-                For i = CH_351N_SKY_MIN To 35
+                For i = CH_351N_SKY_MIN To CH_351N_SKY_MAX
                     dgv(1, i - 1).ReadOnly = True
                     dgv(1, i - 1).Style.BackColor = Color.Gray
                 Next
@@ -63,15 +63,15 @@ Partial Public Class Form1
             End If
 
         ElseIf selectedCat = CAT_351E Then
-            If dgv.RowCount <> 97 Then
+            If dgv.RowCount <> CH_351E_MAX Then
                 dgv.Rows.Clear()
-                For i = 1 To 97
+                For i = 1 To CH_351E_MAX
                     dgv.Rows.Add()
                     dgv.Rows(i - 1).HeaderCell.Value = strChNumber351E(i - 1)
                     Call InitChData(i)
                 Next
                 ' Channels 83–97 are rows 82–96, fifteen channels.
-                For i = CH_351E_SKY_MIN To 97
+                For i = CH_351E_SKY_MIN To CH_351E_SKY_MAX
                     dgv(1, i - 1).ReadOnly = True
                     dgv(1, i - 1).Style.BackColor = Color.Gray
                 Next

@@ -7,7 +7,7 @@ Partial Public Class Form1
         Dim i As Integer
 
         SetControl(False)
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
         SendALmodelName()
         If String.IsNullOrEmpty(strRx) = True Then
             GoTo ERR_HANDLE
@@ -243,9 +243,9 @@ Partial Public Class Form1
         ElseIf selectedCat = CAT_467E Then
             i = CH_467E_MAX
         ElseIf selectedCat = CAT_351N Then
-            i = 35
+            i = CH_351N_MAX
         ElseIf selectedCat = CAT_351E Then
-            i = 97
+            i = CH_351E_MAX
         End If
         For ch = 1 To i
             ExpandCh(ch)

@@ -28,7 +28,7 @@ Partial Public Class Form1
         End If
 
         SetControl(0)
-        sio.BAUD_RATE = 115200
+        sio.BAUD_RATE = BR_NML
         SendALmodelName()
         If String.IsNullOrEmpty(strRx) = True Then
             GoTo NG
@@ -134,11 +134,11 @@ Partial Public Class Form1
                 pbar.Maximum = pbar.Maximum + CH_467E_MAX + 3
                 chMax = CH_467E_MAX
             ElseIf selectedCat = CAT_351N Then
-                pbar.Maximum = pbar.Maximum + 35
-                chMax = 35
+                pbar.Maximum = pbar.Maximum + CH_351N_MAX
+                chMax = CH_351N_MAX
             ElseIf selectedCat = CAT_351E Then
-                pbar.Maximum = pbar.Maximum + 97
-                chMax = 97
+                pbar.Maximum = pbar.Maximum + CH_351E_MAX
+                chMax = CH_351E_MAX
             End If
             pbar.Visible = True
 

@@ -693,12 +693,12 @@ Partial Public Class Form1
                 End If
             ElseIf selectedCat = CAT_351N Then
 
-                If n > 35 Then
+                If n > CH_351N_MAX Then
                     n = 0
                 End If
             ElseIf selectedCat = CAT_351E Then
 
-                If n > 97 Then
+                If n > CH_351E_MAX Then
                     n = 0
                 End If
             End If

@@ -298,14 +298,14 @@ Partial Public Class Form1
 
                     ElseIf selectedCat = CAT_351N Then
 
-                        If ch <= 35 Then
+                        If ch <= CH_351N_MAX Then
                             strCh(ch) = buf(1)
                             ExpandCh(ch)
                         End If
 
                     ElseIf selectedCat = CAT_351E Then
 
-                        If ch <= 97 Then
+                        If ch <= CH_351E_MAX Then
                             strCh(ch) = buf(1)
                             ExpandCh(ch)
                         End If
@@ -602,9 +602,9 @@ Partial Public Class Form1
             ElseIf selectedCat = CAT_467E Then
                 chMax = CH_467E_MAX
             ElseIf selectedCat = CAT_351N Then
-                chMax = 35
+                chMax = CH_351N_MAX
             ElseIf selectedCat = CAT_351E Then
-                chMax = 97
+                chMax = CH_351E_MAX
             End If
 
             For ch As Integer = 1 To chMax
