@@ -369,8 +369,7 @@ Partial Public Class Form1
 
         'scr_sp_visible
         cmbScrSpVisible.Items.Clear()
-        Dim arr As String() = New String() {"オフ", "オン"}
-        For Each item As String In arr
+        For Each item As String In {"オフ", "オン"}
             cmbScrSpVisible.Items.Add(item)
         Next
 

@@ -424,8 +424,7 @@ Partial Public Class Form1
         Next
         '---------------------------------------------------------------
 
-        Dim items_chime As String() = {"鳴らさない", "鳴らす"}
-        For Each item In items_chime
+        For Each item As String In {"鳴らさない", "鳴らす"}
             cmbUplinkChime.Items.Add(item)
             cmbDownlinkChime.Items.Add(item)
             cmbEmgSiren.Items.Add(item)
@@ -486,7 +485,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Function MakeChAdr(ByVal baseAdr As Long, ByVal ch As Integer) As String
         Dim retStr As String
-        retStr = Hex(Val(baseAdr + &H20 * ch))
+        retStr = Hex(baseAdr + &H20 * ch)
         ' The result is padded to at least four hex digits, for example &H120 becomes "0120".
         ' Values above &HFFFF come back longer, not cut.
         Do While retStr.Length < 4
@@ -501,7 +500,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Function MakeIDadr(ByVal baseAdr As Long, ByVal id As Integer) As String
         Dim retStr As String
-        retStr = Hex(Val(baseAdr + &H10 * id))
+        retStr = Hex(baseAdr + &H10 * id)
         ' Padded to at least four hex digits in the same way as MakeChAdr.
         Do While retStr.Length < 4
             retStr = "0" & retStr

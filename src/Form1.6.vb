@@ -158,8 +158,7 @@ Partial Public Class Form1
 
         strOpen(0) = Mid(strRx, 1, 32)
         strOpen(1) = Mid(strRx, 33, 32)
-        ' 33 + 32 = 65, the third 32-character slice.
-        strOpen(2) = Mid(strRx, 33 + 32, 32)
+        strOpen(2) = Mid(strRx, 65, 32)
         strOpen(3) = Mid(strRx, 97, 32)
         For idx As Integer = 0 To 3
             txtOpen(idx).Text = ExpandHex2characters(strOpen(idx))
@@ -366,7 +365,7 @@ Partial Public Class Form1
                         End If
 
                         ' From position 10 to the end, which is the 16-hex-character name.
-                        txtScrSpName.Text = ExpandHex2characters(Mid(strRx, 8 + 2))
+                        txtScrSpName.Text = ExpandHex2characters(Mid(strRx, 10))
                     Else
                         chkScrSp.Checked = False
                     End If

@@ -20,14 +20,14 @@ Partial Public Class Form1
         Dim strTmp As String
         Dim scrsp As Boolean
 
-        ' Evaluated once, before SetControl(0); later steps test scrsp, not the control.
+        ' Evaluated once, before SetControl(False); later steps test scrsp, not the control.
         If chkScrSp.Visible AndAlso chkScrSp.Enabled Then
             scrsp = True
         Else
             scrsp = False
         End If
 
-        SetControl(0)
+        SetControl(False)
         sio.BAUD_RATE = BR_NML
         SendALmodelName()
         If String.IsNullOrEmpty(strRx) = True Then
@@ -107,10 +107,10 @@ Partial Public Class Form1
                 ' radio tag that is empty or starts with "*" is accepted. Any other radio tag must
                 ' equal the form tag, or the write quits without ERROR.
                 strTmp = ExpandHex2characters(Mid(strRx, 1, 32))
-                If System.Text.RegularExpressions.Regex.IsMatch(txtDistributor.Text, "^\*") Then
+                If Regex.IsMatch(txtDistributor.Text, "^\*") Then
                     txtDistributor2.Text = strTmp
                 Else
-                    If (System.Text.RegularExpressions.Regex.IsMatch(strTmp, "^\*") = False AndAlso _
+                    If (Regex.IsMatch(strTmp, "^\*") = False AndAlso _
                         strTmp <> "") Then
                         If MakeCharacters2hex(txtDistributor.Text) = Mid(strRx, 1, 32) Then
                         Else
@@ -318,13 +318,11 @@ Partial Public Class Form1
                     End If
                 Else
                     ' Unlike SCREX, both of these commands must answer OK.
-                    strTmp = "AL~FEX"
-                    strRx = sio.SioSendData(strTmp, 1000)
+                    strRx = sio.SioSendData("AL~FEX", 1000)
                     If strRx = "OK" Then
                     Else : GoTo NG
                     End If
-                    strTmp = "AL~F0FD0W00"
-                    strRx = sio.SioSendData(strTmp, 1000)
+                    strRx = sio.SioSendData("AL~F0FD0W00", 1000)
                     If strRx = "OK" Then
                     Else : GoTo NG
                     End If
@@ -363,7 +361,7 @@ Quit:
 
         sio.SioClose()
         pbar.Visible = False
-        SetControl(1)
+        SetControl(True)
 
     End Sub
 

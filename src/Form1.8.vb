@@ -387,8 +387,8 @@ Partial Public Class Form1
         ' final values: bytes 0-63, 64-127, 128-191 and 192-255.
         strSys = Mid(strSysAll, 1, 128)
         strSys1 = Mid(strSysAll, 129, 128)
-        strSys2 = Mid(strSysAll, 257, 128 * 1)
-        strLis = Mid(strSysAll, 129 + 128 * 2, 128)
+        strSys2 = Mid(strSysAll, 257, 128)
+        strLis = Mid(strSysAll, 385, 128)
 
         Return strSysAll
     End Function

@@ -13,7 +13,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Function MakeCh(ch As Integer) As String
 
-        Dim modelType As Integer = GetSelectedModelType()
+        GetSelectedModelType()
 
         Dim tmp As String
 
@@ -211,10 +211,10 @@ Partial Public Class Form1
         ' Files are read and written as Shift_JIS in both directions, so text in the free fields
         ' must be representable in it.
         Dim sjisEnc As Encoding = Encoding.GetEncoding("shift_jis")
-        Dim buf(), buf2 As String
-        Dim i, ch As Integer, strName As String, ret As String
+        Dim buf() As String
+        Dim i, ch As Integer, strName As String
 
-        Dim modelType As Integer = GetSelectedModelType()
+        GetSelectedModelType()
 
         strName = ""
         If rdoModelS70.Checked = True Then
@@ -261,13 +261,11 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Dim fileName As String = strName
-
         Dim addr As Integer
 
         Try
 
-            Dim lines As String() = File.ReadAllLines(fileName, sjisEnc)
+            Dim lines As String() = File.ReadAllLines(strName, sjisEnc)
 
             For i = 0 To lines.Length - 1
 
@@ -465,7 +463,7 @@ Partial Public Class Form1
             Next
 
             ' Reached only when every line was processed.
-            TITLE_FILE_NAME = " [" & fileName & "]"
+            TITLE_FILE_NAME = " [" & strName & "]"
             Call SetTitleBar()
 
         Catch ex As Exception
@@ -481,54 +479,52 @@ Partial Public Class Form1
         Dim sjisEnc As Encoding = Encoding.GetEncoding("shift_jis")
         Dim tmp As String, addr As Integer, strName As String
 
-        Dim modelType As Integer = GetSelectedModelType()
+        GetSelectedModelType()
 
-        Dim strSaveFileName As String = ""
+        strName = ""
         If rdoModelS70.Checked = True Then
-            strSaveFileName = SelectSaveFile("S70 files(*.S70)|*.S70")
+            strName = SelectSaveFile("S70 files(*.S70)|*.S70")
         ElseIf rdoModelS71.Checked = True Then
-            strSaveFileName = SelectSaveFile("S71 files(*.S71)|*.S71")
+            strName = SelectSaveFile("S71 files(*.S71)|*.S71")
         ElseIf rdoModelS72.Checked = True Then
-            strSaveFileName = SelectSaveFile("S72 files(*.S72)|*.S72")
+            strName = SelectSaveFile("S72 files(*.S72)|*.S72")
         ElseIf rdoModelBU70D.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU70D files(*.B70)|*.B70")
+            strName = SelectSaveFile("BU70D files(*.B70)|*.B70")
         ElseIf rdoModelBU71D.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU71D files(*.B71)|*.B71")
+            strName = SelectSaveFile("BU71D files(*.B71)|*.B71")
         ElseIf rdoModelM60.Checked = True Then
-            strSaveFileName = SelectSaveFile("M60 files(*.M60)|*.M60")
+            strName = SelectSaveFile("M60 files(*.M60)|*.M60")
         ElseIf rdoModelM61.Checked = True Then
-            strSaveFileName = SelectSaveFile("M61 files(*.M61)|*.M61")
+            strName = SelectSaveFile("M61 files(*.M61)|*.M61")
         ElseIf rdoModelM62.Checked = True Then
-            strSaveFileName = SelectSaveFile("M62 files(*.M62)|*.M62")
+            strName = SelectSaveFile("M62 files(*.M62)|*.M62")
         ElseIf rdoModelM80.Checked = True Then
-            strSaveFileName = SelectSaveFile("M80 files(*.M80)|*.M80")
+            strName = SelectSaveFile("M80 files(*.M80)|*.M80")
         ElseIf rdoModelBU60D.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU60D files(*.B60)|*.B60")
+            strName = SelectSaveFile("BU60D files(*.B60)|*.B60")
         ElseIf rdoModelBU61D.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU61D files(*.B61)|*.B61")
+            strName = SelectSaveFile("BU61D files(*.B61)|*.B61")
         ElseIf rdoModelS70E.Checked = True Then
-            strSaveFileName = SelectSaveFile("S70E files(*.S70E)|*.S70E")
+            strName = SelectSaveFile("S70E files(*.S70E)|*.S70E")
         ElseIf rdoModelS71E.Checked = True Then
-            strSaveFileName = SelectSaveFile("S71E files(*.S71E)|*.S71E")
+            strName = SelectSaveFile("S71E files(*.S71E)|*.S71E")
         ElseIf rdoModelBU70DE.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU70DE files(*.B70E)|*.B70E")
+            strName = SelectSaveFile("BU70DE files(*.B70E)|*.B70E")
         ElseIf rdoModelBU71DE.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU71DE files(*.B71E)|*.B71E")
+            strName = SelectSaveFile("BU71DE files(*.B71E)|*.B71E")
         ElseIf rdoModelM60E.Checked = True Then
-            strSaveFileName = SelectSaveFile("M60E files(*.M60E)|*.M60E")
+            strName = SelectSaveFile("M60E files(*.M60E)|*.M60E")
         ElseIf rdoModelM61E.Checked = True Then
-            strSaveFileName = SelectSaveFile("M61E files(*.M61E)|*.M61E")
+            strName = SelectSaveFile("M61E files(*.M61E)|*.M61E")
         ElseIf rdoModelBU60DE.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU60DE files(*.B60E)|*.B60E")
+            strName = SelectSaveFile("BU60DE files(*.B60E)|*.B60E")
         ElseIf rdoModelBU61DE.Checked = True Then
-            strSaveFileName = SelectSaveFile("BU61DE files(*.B61E)|*.B61E")
+            strName = SelectSaveFile("BU61DE files(*.B61E)|*.B61E")
         End If
 
-        If String.IsNullOrEmpty(strSaveFileName) = True Then
+        If String.IsNullOrEmpty(strName) = True Then
             Exit Sub
         End If
-
-        strName = strSaveFileName
 
         Try
 
