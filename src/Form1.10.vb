@@ -5,7 +5,7 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub GridCellEnter1(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellEnter
+    Private Sub dgv_CellEnter(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellEnter
         ' This is true only for the pow, uc, scrCode, scrType, scrEx, skip and chAssign columns,
         ' so only those cells open their list on entry.
         If Not (sender.Columns(e.ColumnIndex).Name <> "pow" _
@@ -110,7 +110,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DataGridView1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv.EditingControlShowing
+    Private Sub dgv_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv.EditingControlShowing
 
         ' Remove an existing event-handler, if present, to avoid  
         ' adding multiple handlers when the editing control is  

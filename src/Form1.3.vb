@@ -522,55 +522,55 @@ Partial Public Class Form1
     ''' settings tab, eight per row on a 130 px pitch.
     ''' </summary>
     Private Sub PutControls()
-        Dim ch As Integer
-        For ch = 0 To 4
-            cmbSettings(ch) = New ComboBox
-            chkSettings(ch) = New CheckBox
-            lblSettings(ch) = New Label
-            With chkSettings(ch)
+        Dim item As Integer
+        For item = 0 To 4
+            cmbSettings(item) = New ComboBox
+            chkSettings(item) = New CheckBox
+            lblSettings(item) = New Label
+            With chkSettings(item)
                 .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-                .Text = arSettingsLabel(ch)
+                .Text = arSettingsLabel(item)
                 .Size = New System.Drawing.Size(120, 20)
-                ' For ch = 3: x = 20 + 130 * 3 = 410 and y = 330.
-                .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (ch Mod 8), 330 + (ch \ 8) * 50)
+                ' For item = 3: x = 20 + 130 * 3 = 410 and y = 330.
+                .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (item Mod 8), 330 + (item \ 8) * 50)
                 .TabStop = False
                 .Checked = True
             End With
-            With lblSettings(ch)
+            With lblSettings(item)
                 .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-                .Text = arSettingsLabel(ch)
+                .Text = arSettingsLabel(item)
                 .Size = New System.Drawing.Size(120, 20)
-                .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (ch Mod 8), 335 + (ch \ 8) * 50)
+                .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (item Mod 8), 335 + (item \ 8) * 50)
                 .TabStop = False
             End With
-            With cmbSettings(ch)
+            With cmbSettings(item)
                 .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
                 .Size = New System.Drawing.Size(120, 20)
                 .Text = ""
-                .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (ch Mod 8), 350 + (ch \ 8) * 50)
+                .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (item Mod 8), 350 + (item \ 8) * 50)
                 .TabStop = False
                 .DropDownStyle = ComboBoxStyle.DropDownList
             End With
 
-            Me.TabCH.Controls.Add(cmbSettings(ch))
-            Me.TabCH.Controls.Add(chkSettings(ch))
-            Me.TabCH.Controls.Add(lblSettings(ch))
+            Me.TabCH.Controls.Add(cmbSettings(item))
+            Me.TabCH.Controls.Add(chkSettings(item))
+            Me.TabCH.Controls.Add(lblSettings(item))
         Next
 
-        For ch = 5 To arSettingsLabel.Length - 1
-            cmbSettings(ch) = New ComboBox
-            chkSettings(ch) = New CheckBox
-            lblSettings(ch) = New Label
-            With chkSettings(ch)
+        For item = 5 To arSettingsLabel.Length - 1
+            cmbSettings(item) = New ComboBox
+            chkSettings(item) = New CheckBox
+            lblSettings(item) = New Label
+            With chkSettings(item)
                 .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-                .Text = arSettingsLabel(ch)
+                .Text = arSettingsLabel(item)
                 .Size = New System.Drawing.Size(120, 20)
-                ' The last three entries use (ch - 8) and y = 35 instead, which places them on
+                ' The last three entries use (item - 8) and y = 35 instead, which places them on
                 ' another row.
-                If ch < arSettingsLabel.Length - 1 - 2 Then
-                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((ch - 5) Mod 8), 15 + ((ch - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
+                If item < arSettingsLabel.Length - 1 - 2 Then
+                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((item - 5) Mod 8), 15 + ((item - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
                 Else
-                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((ch - 8) Mod 8), 35 + ((ch - 8) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
+                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((item - 8) Mod 8), 35 + ((item - 8) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
                 End If
 
                 .TabStop = False
@@ -578,26 +578,26 @@ Partial Public Class Form1
             End With
             ' The last six entries get no layout or font for their combo and label. Both are still
             ' created and added with default properties.
-            If ch < arSettingsLabel.Length - 1 - 5 Then
-                With cmbSettings(ch)
+            If item < arSettingsLabel.Length - 1 - 5 Then
+                With cmbSettings(item)
                     .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
                     .Size = New System.Drawing.Size(120, 20)
                     .Text = ""
-                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((ch - 5) Mod 8), 35 + ((ch - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
+                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((item - 5) Mod 8), 35 + ((item - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
                     .TabStop = False
                     .DropDownStyle = ComboBoxStyle.DropDownList
                 End With
-                With lblSettings(ch)
+                With lblSettings(item)
                     .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-                    .Text = arSettingsLabel(ch)
+                    .Text = arSettingsLabel(item)
                     .Size = New System.Drawing.Size(120, 20)
-                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((ch - 5) Mod 8), 15 + ((ch - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM + 5)
+                    .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((item - 5) Mod 8), 15 + ((item - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM + 5)
                     .TabStop = False
                 End With
             End If
-            Me.TabSettings.Controls.Add(cmbSettings(ch))
-            Me.TabSettings.Controls.Add(lblSettings(ch))
-            Me.TabSettings.Controls.Add(chkSettings(ch))
+            Me.TabSettings.Controls.Add(cmbSettings(item))
+            Me.TabSettings.Controls.Add(lblSettings(item))
+            Me.TabSettings.Controls.Add(chkSettings(item))
         Next
     End Sub
 End Class

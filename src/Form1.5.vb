@@ -106,16 +106,16 @@ Partial Public Class Form1
         Next
 
         'ドロップダウンに「全局-個別001-200-グループ01-10」の連番を生成
-        For Each sound_target As settings In {settings.IND_TARGET, settings.EMG_TARGET, settings.SUB_TARGET}
+        For Each target As settings In {settings.IND_TARGET, settings.EMG_TARGET, settings.SUB_TARGET}
 
             ' Each target list holds 211 items: index 0 is 全局, 1 to 200 are 個別001 to 個別200, and
             ' 201 to 210 are グループ01 to グループ10. For example, index 201 is グループ01.
-            cmbSettings(sound_target).Items.Add("全局")
+            cmbSettings(target).Items.Add("全局")
             For i As Integer = 1 To 200
-                cmbSettings(sound_target).Items.Add("個別" & Format(i, "000"))
+                cmbSettings(target).Items.Add("個別" & Format(i, "000"))
             Next
             For j As Integer = 1 To 10
-                cmbSettings(sound_target).Items.Add("グループ" & Format(j, "00"))
+                cmbSettings(target).Items.Add("グループ" & Format(j, "00"))
             Next
         Next
 
@@ -310,12 +310,12 @@ Partial Public Class Form1
             cmbSettings(87).Items.Add(item)
         Next
 
-        For Each lot As settings In {settings.ALM_SOUND_ONLY, settings.ALM_EMG_SOUND, settings.ALM_EMG_SILENT, settings.ALM_VOICE_TX, settings.ALM_RX}
+        For Each alarm As settings In {settings.ALM_SOUND_ONLY, settings.ALM_EMG_SOUND, settings.ALM_EMG_SILENT, settings.ALM_VOICE_TX, settings.ALM_RX}
             ' Each list holds 61 items: index 0 is オフ, and index n is n seconds.
-            cmbSettings(lot).Items.Add("オフ")
+            cmbSettings(alarm).Items.Add("オフ")
 
             For i As Integer = 1 To 60
-                cmbSettings(lot).Items.Add(i & "秒")
+                cmbSettings(alarm).Items.Add(i & "秒")
             Next
         Next
 

@@ -333,33 +333,33 @@ Partial Public Class Form1
                     If Regex.IsMatch(strRx, "^[0-9]{2}[0-9]{3}[0-9]{2}[0-9]{2}[0-9A-F]{16}$") = True Then
                         chkScrSp.Checked = True
 
-                        Dim val16 As Integer
-                        val16 = Val(Mid(strRx, 1, 2))
+                        Dim value As Integer
+                        value = Val(Mid(strRx, 1, 2))
                         ' Type 16 to 63 maps to list index 0 to 47. For example, 20 selects index
                         ' 4.
-                        If (val16 >= 16) And (val16 <= 63) Then
-                            cmbScrSpType.SelectedIndex = (val16 - 16)
+                        If (value >= 16) And (value <= 63) Then
+                            cmbScrSpType.SelectedIndex = (value - 16)
                         Else
                             chkScrSp.Checked = False
                         End If
 
-                        val16 = Val(Mid(strRx, 3, 3))
-                        If (val16 >= 1) And (val16 <= 511) Then
-                            cmbScrSpGrp.SelectedIndex = (val16 - 1)
+                        value = Val(Mid(strRx, 3, 3))
+                        If (value >= 1) And (value <= 511) Then
+                            cmbScrSpGrp.SelectedIndex = (value - 1)
                         Else
                             chkScrSp.Checked = False
                         End If
 
-                        val16 = Val(Mid(strRx, 6, 2))
-                        If (val16 >= 1) And (val16 <= 50) Then
-                            cmbScrSpCode.SelectedIndex = (val16 - 1)
+                        value = Val(Mid(strRx, 6, 2))
+                        If (value >= 1) And (value <= 50) Then
+                            cmbScrSpCode.SelectedIndex = (value - 1)
                         Else
                             chkScrSp.Checked = False
                         End If
 
-                        val16 = Val(Mid(strRx, 8, 2))
-                        If (val16 <= 1) Then
-                            cmbScrSpVisible.SelectedIndex = (val16)
+                        value = Val(Mid(strRx, 8, 2))
+                        If (value <= 1) Then
+                            cmbScrSpVisible.SelectedIndex = (value)
                         Else
                             chkScrSp.Checked = False
                         End If

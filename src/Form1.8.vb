@@ -650,12 +650,12 @@ Partial Public Class Form1
         End If
         dgv(3, ch - 1).Value = strScrCode(n)
 
-        '    Script Type 
+        '    Scramble Type
 
         n = "&H" & Mid(strCh(ch), 17, 2)
         dgv(4, ch - 1).Value = strScrType(n)
 
-        '    Script Etercition Pattern 
+        '    Scramble Ex Pattern
 
         n = "&H" & Mid(strCh(ch), 23, 2) & Mid(strCh(ch), 21, 2)
         ' The pattern is 1-based. Values outside 1-50 become 1, so list entry 0 is shown.
