@@ -24,10 +24,6 @@ Partial Public Class Form1
     Dim CAB_HANDY = 1
     Dim CAB_MOBILE = 2
 
-    ''' <summary>
-    ''' Each size given is the upper index, so an array holds one more element than the number
-    ''' shown: strUC has 512 slots and strScrCode 32768.
-    ''' </summary>
     Dim strOpen(3) As String
     Dim strSMS(3) As String
     Dim strUC(511) As String
@@ -38,28 +34,15 @@ Partial Public Class Form1
     Dim strScrEx(49) As String
     Dim strChNumber351N(34) As String
     Dim strChNumber351E(96) As String
-    ''' <summary>
-    ''' VB takes the upper bound here, so CH_467N_MAX - 1 yields exactly CH_467N_MAX elements, 0 to
-    ''' 64.
-    ''' </summary>
     Dim strChNumber467N(CH_467N_MAX - 1) As String
-    ''' <summary>
-    ''' Likewise 75 elements, 0 to 74.
-    ''' </summary>
     Dim strChNumber467E(CH_467E_MAX - 1) As String
     Dim strID(210) As String
     Dim strCh(99) As String
-    ''' <summary>
-    ''' Starts as an empty string rather than Nothing.
-    ''' </summary>
     Dim strClip As String = ""
     '-----------------------------------------------------------------------------------------
 #Region "全てのコントロール配列の宣言"
     '全てのコントロール配列の宣言
     Dim cmbSettings(118) As System.Windows.Forms.ComboBox
-    ''' <summary>
-    ''' The three control arrays share the index range 0 to 118, 119 slots each.
-    ''' </summary>
     Dim chkSettings(118) As System.Windows.Forms.CheckBox
     Dim lblSettings(118) As System.Windows.Forms.Label
 #End Region

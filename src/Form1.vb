@@ -34,10 +34,6 @@ Partial Public Class Form1
 
     'Convert String
     Dim strSys, strSys1, strSys2, strSys22, strLis, strSysAll, strSysMin, strSys1Min, strSys2Min, strLisMin, strMinAll As String
-    ''' <summary>
-    ''' In VB.NET a single As clause types every name in the list, so all of these are String. Each
-    ''' starts as Nothing, not an empty string.
-    ''' </summary>
     Dim strSysS70, strSys1S70, strSys2S70, strSys22S70, strLisS70, strSysAllS70, strSysMinS70, strSys1MinS70, strSys2MinS70, strLisMinS70, strMinAllS70 As String
     Dim strSysM60, strSys1M60, strSys2M60, strSys22M60, strLisM60, strSysAllM60, strSysMinM60, strSys1MinM60, strSys2MinM60, strLisMinM60, strMinAllM60 As String
 
