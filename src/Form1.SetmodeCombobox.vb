@@ -7,8 +7,6 @@ Partial Public Class Form1
     Private Const SETMODE_CONTROL_LAYOUT_PARAM As Integer = 38 'チャンネル設定の前までの設定項目数(最終設定項目-1★)
     Private Const CH_351E_SKY_MIN As Integer = 83
     Private Const CH_467E_MAX As Integer = 75
-    Private Const CH_467E_RPT_MIN As Integer = 76
-    Private Const CH_467E_RPT_MAX As Integer = 85
 
     Private Const CH_351N_SKY_MIN As Integer = 31
     Private Const CH_467N_MAX As Integer = 65
